@@ -1,0 +1,465 @@
+Imports System.IO
+Imports System.Security.Cryptography
+Imports System.Text
+
+Partial Public Class frmMain
+    Inherits System.Windows.Forms.Form
+
+#Region "Declarations and Properties"
+    Private strOutputEncrypt As String
+    Public pd As PersonalData
+    Private nn As String
+
+    Friend WithEvents OpenFileDialog As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents FolderBrowserDialog As System.Windows.Forms.FolderBrowserDialog
+#End Region
+
+#Region "Encryption - Decryption"
+    Private Function decoding1()
+        Dim fa As String = ""
+        Dim fb As String = ""
+        Dim fc As String = ""
+        If w = "97" Then
+            fa = "a"
+        ElseIf w = "98" Then
+            fa = "b"
+        ElseIf w = "99" Then
+            fa = "c"
+        ElseIf w = "100" Then
+            fa = "d"
+        ElseIf w = "101" Then
+            fa = "e"
+        ElseIf w = "102" Then
+            fa = "f"
+        ElseIf w = "103" Then
+            fa = "g"
+        ElseIf w = "104" Then
+            fa = "h"
+        ElseIf w = "105" Then
+            fa = "i"
+        ElseIf w = "106" Then
+            fa = "j"
+        ElseIf w = "107" Then
+            fa = "k"
+        ElseIf w = "108" Then
+            fa = "l"
+        ElseIf w = "109" Then
+            fa = "m"
+        ElseIf w = "110" Then
+            fa = "n"
+        ElseIf w = "111" Then
+            fa = "o"
+        ElseIf w = "112" Then
+            fa = "p"
+        ElseIf w = "113" Then
+            fa = "q"
+        ElseIf w = "114" Then
+            fa = "r"
+        ElseIf w = "115" Then
+            fa = "s"
+        ElseIf w = "116" Then
+            fa = "t"
+        ElseIf w = "117" Then
+            fa = "u"
+        ElseIf w = "118" Then
+            fa = "v"
+        ElseIf w = "119" Then
+            fa = "w"
+        ElseIf w = "120" Then
+            fa = "x"
+        ElseIf w = "121" Then
+            fa = "y"
+        ElseIf w = "122" Then
+            fa = "z"
+        ElseIf w = "q" Then
+            fa = "0"
+        ElseIf w = "r" Then
+            fa = "1"
+        ElseIf w = "s" Then
+            fa = "2"
+        ElseIf w = "t" Then
+            fa = "3"
+        ElseIf w = "u" Then
+            fa = "4"
+        ElseIf w = "v" Then
+            fa = "5"
+        ElseIf w = "w" Then
+            fa = "6"
+        ElseIf w = "x" Then
+            fa = "7"
+        ElseIf w = "y" Then
+            fa = "8"
+        ElseIf w = "z" Then
+            fa = "9"
+        End If
+
+        If y = "97" Then
+            fb = "a"
+        ElseIf y = "98" Then
+            fb = "b"
+        ElseIf y = "99" Then
+            fb = "c"
+        ElseIf y = "100" Then
+            fb = "d"
+        ElseIf y = "101" Then
+            fb = "e"
+        ElseIf y = "102" Then
+            fb = "f"
+        ElseIf y = "103" Then
+            fb = "g"
+        ElseIf y = "104" Then
+            fb = "h"
+        ElseIf y = "105" Then
+            fb = "i"
+        ElseIf y = "106" Then
+            fb = "j"
+        ElseIf y = "107" Then
+            fb = "k"
+        ElseIf y = "108" Then
+            fb = "l"
+        ElseIf y = "109" Then
+            fb = "m"
+        ElseIf y = "110" Then
+            fb = "n"
+        ElseIf y = "111" Then
+            fb = "o"
+        ElseIf y = "112" Then
+            fb = "p"
+        ElseIf y = "113" Then
+            fb = "q"
+        ElseIf y = "114" Then
+            fb = "r"
+        ElseIf y = "115" Then
+            fb = "s"
+        ElseIf y = "116" Then
+            fb = "t"
+        ElseIf y = "117" Then
+            fb = "u"
+        ElseIf y = "118" Then
+            fb = "v"
+        ElseIf y = "119" Then
+            fb = "w"
+        ElseIf y = "120" Then
+            fb = "x"
+        ElseIf y = "121" Then
+            fb = "y"
+        ElseIf y = "122" Then
+            fb = "z"
+        ElseIf y = "q" Then
+            fb = "0"
+        ElseIf y = "r" Then
+            fb = "1"
+        ElseIf y = "s" Then
+            fb = "2"
+        ElseIf y = "t" Then
+            fb = "3"
+        ElseIf y = "u" Then
+            fb = "4"
+        ElseIf y = "v" Then
+            fb = "5"
+        ElseIf y = "w" Then
+            fb = "6"
+        ElseIf y = "x" Then
+            fb = "7"
+        ElseIf y = "y" Then
+            fb = "8"
+        ElseIf y = "z" Then
+            fb = "9"
+        End If
+
+        If x = "97" Then
+            fc = "a"
+        ElseIf x = "98" Then
+            fc = "b"
+        ElseIf x = "99" Then
+            fc = "c"
+        ElseIf x = "100" Then
+            fc = "d"
+        ElseIf x = "101" Then
+            fc = "e"
+        ElseIf x = "102" Then
+            fc = "f"
+        ElseIf x = "103" Then
+            fc = "g"
+        ElseIf x = "104" Then
+            fc = "h"
+        ElseIf x = "105" Then
+            fc = "i"
+        ElseIf x = "106" Then
+            fc = "j"
+        ElseIf x = "107" Then
+            fc = "k"
+        ElseIf x = "108" Then
+            fc = "l"
+        ElseIf x = "109" Then
+            fc = "m"
+        ElseIf x = "110" Then
+            fc = "n"
+        ElseIf x = "111" Then
+            fc = "o"
+        ElseIf x = "112" Then
+            fc = "p"
+        ElseIf x = "113" Then
+            fc = "q"
+        ElseIf x = "114" Then
+            fc = "r"
+        ElseIf x = "115" Then
+            fc = "s"
+        ElseIf x = "116" Then
+            fc = "t"
+        ElseIf x = "117" Then
+            fc = "u"
+        ElseIf x = "118" Then
+            fc = "v"
+        ElseIf x = "119" Then
+            fc = "w"
+        ElseIf x = "120" Then
+            fc = "x"
+        ElseIf x = "121" Then
+            fc = "y"
+        ElseIf x = "122" Then
+            fc = "z"
+        ElseIf x = "q" Then
+            fc = "0"
+        ElseIf x = "r" Then
+            fc = "1"
+        ElseIf x = "s" Then
+            fc = "2"
+        ElseIf x = "t" Then
+            fc = "3"
+        ElseIf x = "u" Then
+            fc = "4"
+        ElseIf x = "v" Then
+            fc = "5"
+        ElseIf x = "w" Then
+            fc = "6"
+        ElseIf x = "x" Then
+            fc = "7"
+        ElseIf x = "y" Then
+            fc = "8"
+        ElseIf x = "z" Then
+            fc = "9"
+        End If
+
+        Me.strOutputDecrypt = Trim(txtDestinationDecrypt.Text) & "." & fa & fb & fc
+        Me.txtDestinationDecrypt.Text = Me.strOutputDecrypt
+    End Function
+#End Region
+
+#Region "EncryptTab Controls"
+    'Open up new file dialogue box for the user to browse for the file they wish to encrypt.
+    Private Sub btnBrowseEncrypt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrowseEncrypt.Click
+        Dim intCount As Integer
+        Dim varBackslashPos As Integer
+        Dim strDirectory As String
+        Dim intRand As Integer
+
+        Me.OpenFileDialog.FileName = ""
+        Me.OpenFileDialog.Title = "Choose a file to encrypt"
+        Me.OpenFileDialog.InitialDirectory = "C:\"
+        Me.OpenFileDialog.Filter = "All Files (*.*) | *.*"
+
+        If Me.OpenFileDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            Me.strFileToEncrypt = Me.OpenFileDialog.FileName
+            Me.txtFileToEncrypt.Text = strFileToEncrypt
+
+            'Gather the directory and file name, replace all the dots in file name with
+            'underscores so that the user can see the file extension.
+            varBackslashPos = 0
+            intCount = 0
+            Do Until Me.strFileToEncrypt.IndexOf("\"c, intCount) = -1
+                varBackslashPos = Me.strFileToEncrypt.IndexOf("\"c, intCount)
+                intCount = varBackslashPos + 1
+            Loop
+            Me.strOutputEncrypt = Me.strFileToEncrypt.Substring(varBackslashPos + 1)
+            strDirectory = Me.strFileToEncrypt.Substring(0, varBackslashPos + 1)
+            Me.strOutputEncrypt = Me.strOutputEncrypt.Replace("."c, "_"c)
+            Me.txtDestinationEncrypt.Text = strDirectory & Me.strOutputEncrypt.Substring(0, Me.strOutputEncrypt.Length - 4) & ".dxs"
+            Me.extension = Me.strOutputEncrypt.Substring(Me.strOutputEncrypt.Length - 3, 3)
+            Me.btnEncrypt.Enabled = True
+            Me.btnChangeEncrypt.Enabled = True
+
+            'Pick a random encoding scheme for the destination file.
+            intRand = GetRandomNumber(1, 6)
+
+            Select Case intRand
+                Case Is = 1
+                    encoding1()
+                    Me.TextBox5.Text = Me.TextBox5.Text & "-1"
+                    Me.Label15.Text = Me.Label15.Text & "-1"
+                Case Is = 2
+                    encoding2()
+                    Me.TextBox5.Text = Me.TextBox5.Text & "-2"
+                    Me.Label15.Text = Me.Label15.Text & "-2"
+                Case Is = 3
+                    encoding3()
+                    Me.TextBox5.Text = Me.TextBox5.Text & "-3"
+                    Me.Label15.Text = Me.Label15.Text & "-3"
+                Case Is = 4
+                    encoding4()
+                    Me.TextBox5.Text = Me.TextBox5.Text & "-4"
+                    Me.Label15.Text = Me.Label15.Text & "-4"
+                Case Is = 5
+                    encoding5()
+                    Me.TextBox5.Text = Me.TextBox5.Text & "-5"
+                    Me.Label15.Text = Me.Label15.Text & "-5"
+                Case Is = 6
+                    encoding6()
+                    Me.TextBox5.Text = Me.TextBox5.Text & "-6"
+                    Me.Label15.Text = Me.Label15.Text & "-6"
+            End Select
+        End If
+    End Sub
+
+    'Open up new file dialogue box for the user to browse for the file they wish to decrypt.
+    Private Sub btnBrowseDecrypt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrowseDecrypt.Click
+        Dim strDirectory As String
+        Dim intCount As Integer
+        Dim varBackslashPos As Integer
+
+        Me.OpenFileDialog.FileName = ""
+        Me.OpenFileDialog.Title = "Choose a file to decrypt"
+        Me.OpenFileDialog.InitialDirectory = "C:\"
+        Me.OpenFileDialog.Filter = "Encrypted Files (*.dxs) | *.dxs"
+
+        If Me.OpenFileDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            Me.strFileToDecrypt = Me.OpenFileDialog.FileName
+            Me.txtFileToDecrypt.Text = strFileToDecrypt
+
+            'Strip off the .dxs extension, gather the directory and file name, and
+            'replace all the underscores in file name with periods so that the user can see the file extension.
+            varBackslashPos = 0
+            intCount = 0
+            Do Until Me.strFileToDecrypt.IndexOf("\"c, intCount) = -1
+                varBackslashPos = Me.strFileToDecrypt.IndexOf("\"c, intCount)
+                intCount = varBackslashPos + 1
+            Loop
+            Me.strOutputDecrypt = Me.strFileToDecrypt.Substring(0, Me.strFileToDecrypt.Length - 4)
+            strDirectory = Me.strFileToDecrypt.Substring(0, varBackslashPos + 1)
+            Me.strOutputDecrypt = Me.strOutputDecrypt.Substring(varBackslashPos + 1)
+            Me.txtDestinationDecrypt.Text = strDirectory & Me.strOutputDecrypt.Replace("_"c, "."c)
+            Me.btnDecrypt.Enabled = True
+            Me.btnChangeDecrypt.Enabled = True
+        End If
+    End Sub
+
+    'Let user select the output directory and modify the file name if they so choose.
+    Private Sub btnChangeEncrypt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnChangeEncrypt.Click
+        Me.FolderBrowserDialog.Description = "Select a folder to place the encrypted file in."
+
+        If Me.FolderBrowserDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            Me.txtDestinationEncrypt.Text = Me.FolderBrowserDialog.SelectedPath & "\" & Me.strOutputEncrypt & ".dxs"
+        End If
+    End Sub
+
+    'Let user select the output directory and modify the file name if they so choose.
+    Private Sub btnChangeDecrypt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnChangeDecrypt.Click
+        Me.FolderBrowserDialog.Description = "Select a folder for to place the decrypted file in."
+
+        If Me.FolderBrowserDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            Me.txtDestinationDecrypt.Text = Me.FolderBrowserDialog.SelectedPath & "\" & Me.strOutputDecrypt.Replace("_"c, "."c)
+        End If
+    End Sub
+
+    'Before calling the subroutines to create key and iv and encrypt, check that the password
+    'and its confirmation match.  Only then will the subroutines be called; otherwise the user
+    'is asked to re-enter the password.
+    Private Sub btnEncrypt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEncrypt.Click
+        Dim IVByte() As Byte
+        Dim keyBytes() As Byte
+
+        If Me.txtConPassEncrypt.Text = Me.txtPassEncrypt.Text Then
+            Me.txtPassEncrypt.Text = Me.txtPassEncrypt.Text & Trim(Me.TextBox5.Text)
+            Me.txtConPassEncrypt.Text = Me.txtConPassEncrypt.Text & Trim(Me.TextBox5.Text)
+
+            'Create the keys that will be ued to encrypt the file.
+            keyBytes = CreateKey(Me.txtPassEncrypt.Text)
+            IVByte = CreateIV(Me.txtPassEncrypt.Text)
+
+            'Encrypt the file to the selected directory.
+            EncryptOrDecryptFile(Me.strFileToEncrypt, Me.txtDestinationEncrypt.Text, keyBytes, IVByte, CryptoAction.ActionEncrypt)
+
+        Else
+            MsgBox("Please re-enter your password.", MsgBoxStyle.Exclamation)
+            Me.txtPassEncrypt.Text = ""
+            Me.txtConPassEncrypt.Text = ""
+        End If
+    End Sub
+#End Region
+
+#Region "DecryptTab Controls"
+    'Before calling the subroutines to create key and iv and decrypt, check that the password
+    'and its confirmation match.  Only then will the subroutines be called; otherwise the user
+    'is asked to re-enter the password.
+    Private Sub btnDecrypt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDecrypt.Click
+        Dim IVByte() As Byte
+        Dim keyBytes() As Byte
+
+        If Me.txtConPassDecrypt.Text = Me.txtPassDecrypt.Text Then
+            Trim(Me.TextBox6.Text)
+            Me.nn = Mid(Trim(Me.TextBox6.Text), Me.TextBox6.TextLength, 1)
+
+            Dim words() As String = Me.TextBox6.Text.Split(CType("-", Char))
+
+            Me.w = words(0)
+            Me.y = words(1)
+            Me.x = words(2)
+
+            If nn = "6" Then
+                decoding6()
+            ElseIf nn = "5" Then
+                decoding5()
+            ElseIf nn = "4" Then
+                decoding4()
+            ElseIf nn = "3" Then
+                decoding3()
+            ElseIf nn = "2" Then
+                decoding2()
+            ElseIf nn = "1" Then
+                decoding1()
+            End If
+
+            Me.txtPassDecrypt.Text = Me.txtPassDecrypt.Text & Trim(Me.TextBox6.Text)
+            Me.txtConPassDecrypt.Text = Me.txtConPassDecrypt.Text & Trim(Me.TextBox6.Text)
+
+            'Generate the keys necessary to decrypt the file.
+            keyBytes = CreateKey(Me.txtPassDecrypt.Text)
+            IVByte = CreateIV(Me.txtPassDecrypt.Text)
+
+            'Decrypt the file to the selected destination = Me.txtDestinationDecrypt.Text.
+            EncryptOrDecryptFile(Me.strFileToDecrypt, Me.txtDestinationDecrypt.Text, keyBytes, IVByte, CryptoAction.ActionDecrypt)
+        Else
+            MsgBox("Please re-enter your password.", MsgBoxStyle.Exclamation)
+            Me.txtPassDecrypt.Text = ""
+            Me.txtConPassDecrypt.Text = ""
+        End If
+    End Sub
+#End Region
+
+#Region "Open File From Path"
+    Public Sub OpenFromPath(ByVal sFilePath As String)
+        pd = New PersonalData
+        Dim intCount As Integer
+        Dim varBackslashPos As Integer
+        Dim strDirectory As String
+
+        strFileToDecrypt = sFilePath
+        txtFileToDecrypt.Text = strFileToDecrypt
+
+        varBackslashPos = 0
+        intCount = 0
+        Do Until Me.strFileToDecrypt.IndexOf("\"c, intCount) = -1
+            varBackslashPos = Me.strFileToDecrypt.IndexOf("\"c, intCount)
+            intCount = varBackslashPos + 1
+        Loop
+        Me.strOutputDecrypt = Me.strFileToDecrypt.Substring(0, Me.strFileToDecrypt.Length - 4)
+        strDirectory = Me.strFileToDecrypt.Substring(0, varBackslashPos + 1)
+        Me.strOutputDecrypt = Me.strOutputDecrypt.Substring(varBackslashPos + 1)
+        Me.txtDestinationDecrypt.Text = strDirectory & Me.strOutputDecrypt.Replace("_"c, "."c)
+        Me.btnDecrypt.Enabled = True
+        Me.btnChangeDecrypt.Enabled = True
+
+    End Sub
+#End Region
+
+End Class
