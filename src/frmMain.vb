@@ -16,6 +16,11 @@ Partial Public Class frmMain
     Dim r As String
     Dim objRandom As Random
 
+    Private Enum CryptoAction
+        ActionEncrypt
+        ActionDecrypt
+    End Enum
+
     Friend WithEvents txtDestinationEncrypt As System.Windows.Forms.TextBox
     Friend WithEvents btnEncrypt As System.Windows.Forms.Button
     Friend WithEvents txtConPassEncrypt As System.Windows.Forms.TextBox

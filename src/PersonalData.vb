@@ -1,0 +1,2 @@
+Public Class PersonalData
+End Class
