@@ -1,5 +1,7 @@
 Imports System.Windows.Forms
 
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 Public Class StartTests
     <Fact>
     Public Sub StartWithADxsPathLoadsItOnTheDecryptSide()
