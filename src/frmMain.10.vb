@@ -727,8 +727,8 @@ Partial Public Class frmMain
             'underscores so that the user can see the file extension.
             varBackslashPos = 0
             intCount = 0
-            Do Until Me.strFileToEncrypt.IndexOf("\"c, intCount) = -1
-                varBackslashPos = Me.strFileToEncrypt.IndexOf("\"c, intCount)
+            Do Until Me.strFileToEncrypt.IndexOf(Path.DirectorySeparatorChar, intCount) = -1
+                varBackslashPos = Me.strFileToEncrypt.IndexOf(Path.DirectorySeparatorChar, intCount)
                 intCount = varBackslashPos + 1
             Loop
             Me.strOutputEncrypt = Me.strFileToEncrypt.Substring(varBackslashPos + 1)
@@ -790,8 +790,8 @@ Partial Public Class frmMain
             'replace all the underscores in file name with periods so that the user can see the file extension.
             varBackslashPos = 0
             intCount = 0
-            Do Until Me.strFileToDecrypt.IndexOf("\"c, intCount) = -1
-                varBackslashPos = Me.strFileToDecrypt.IndexOf("\"c, intCount)
+            Do Until Me.strFileToDecrypt.IndexOf(Path.DirectorySeparatorChar, intCount) = -1
+                varBackslashPos = Me.strFileToDecrypt.IndexOf(Path.DirectorySeparatorChar, intCount)
                 intCount = varBackslashPos + 1
             Loop
             Me.strOutputDecrypt = Me.strFileToDecrypt.Substring(0, Me.strFileToDecrypt.Length - 4)
@@ -808,7 +808,7 @@ Partial Public Class frmMain
         Me.FolderBrowserDialog.Description = "Select a folder to place the encrypted file in."
 
         If Me.FolderBrowserDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            Me.txtDestinationEncrypt.Text = Me.FolderBrowserDialog.SelectedPath & "\" & Me.strOutputEncrypt & ".dxs"
+            Me.txtDestinationEncrypt.Text = Me.FolderBrowserDialog.SelectedPath & "\" & Me.strOutputEncrypt.Substring(0, Me.strOutputEncrypt.Length - 4) & ".dxs"
         End If
     End Sub
 
@@ -908,8 +908,8 @@ Partial Public Class frmMain
 
         varBackslashPos = 0
         intCount = 0
-        Do Until Me.strFileToDecrypt.IndexOf("\"c, intCount) = -1
-            varBackslashPos = Me.strFileToDecrypt.IndexOf("\"c, intCount)
+        Do Until Me.strFileToDecrypt.IndexOf(Path.DirectorySeparatorChar, intCount) = -1
+            varBackslashPos = Me.strFileToDecrypt.IndexOf(Path.DirectorySeparatorChar, intCount)
             intCount = varBackslashPos + 1
         Loop
         Me.strOutputDecrypt = Me.strFileToDecrypt.Substring(0, Me.strFileToDecrypt.Length - 4)

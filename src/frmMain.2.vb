@@ -234,25 +234,25 @@ Partial Public Class frmMain
         ElseIf r = "z" Then
             code = code + "-78"
         ElseIf r = "0" Then
-            code = code + "-99"
+            code = code + "-aa"
         ElseIf r = "1" Then
-            code = code + "-88"
+            code = code + "-bb"
         ElseIf r = "2" Then
-            code = code + "-77"
+            code = code + "-cc"
         ElseIf r = "3" Then
-            code = code + "-66"
+            code = code + "-dd"
         ElseIf r = "4" Then
-            code = code + "-55"
+            code = code + "-ee"
         ElseIf r = "5" Then
-            code = code + "-44"
+            code = code + "-ff"
         ElseIf r = "6" Then
-            code = code + "-33"
+            code = code + "-gg"
         ElseIf r = "7" Then
-            code = code + "-22"
+            code = code + "-hh"
         ElseIf r = "8" Then
-            code = code + "-11"
+            code = code + "-ii"
         ElseIf r = "9" Then
-            code = code + "-00"
+            code = code + "-jj"
 
         End If
 

@@ -14,7 +14,7 @@ Partial Public Class frmMain
     Dim p As String
     Dim q As String
     Dim r As String
-    Dim objRandom As Random
+    Dim objRandom As New Random
 
     Private Enum CryptoAction
         ActionEncrypt

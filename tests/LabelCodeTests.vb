@@ -14,6 +14,7 @@ Public Class LabelCodeTests
     <InlineData(4, "7zX")>
     <InlineData(5, "Mp3")>
     <InlineData(5, "7zX")>
+    <InlineData(5, "m4a")>
     <InlineData(6, "Mp3")>
     <InlineData(6, "7zX")>
     Public Sub DecoderGivesBackTheExtensionItsEncoderWrote(scheme As Integer, ext As String)
