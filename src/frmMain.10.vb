@@ -865,6 +865,9 @@ Partial Public Class frmMain
             Me.y = words(1)
             Me.x = words(2)
 
+            'The decoders add the extension; keep the destination as it was, for a retry.
+            Me.strDestinationBeforeDecrypt = Me.txtDestinationDecrypt.Text
+            Me.strOutputBeforeDecrypt = Me.strOutputDecrypt
             If nn = "6" Then
                 decoding6()
             ElseIf nn = "5" Then

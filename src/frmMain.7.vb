@@ -2,6 +2,8 @@ Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
     Private strOutputDecrypt As String
+    Private strDestinationBeforeDecrypt As String
+    Private strOutputBeforeDecrypt As String
 
     Private Function decoding6() As Object
         Dim b1 As String = ""

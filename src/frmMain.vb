@@ -183,6 +183,8 @@ Partial Public Class frmMain
                 pbStatus.Value = 0
                 txtPassDecrypt.Text = ""
                 txtConPassDecrypt.Text = ""
+                txtDestinationDecrypt.Text = strDestinationBeforeDecrypt
+                strOutputDecrypt = strOutputBeforeDecrypt
                 MsgBox("Please check to make sure that you entered the correct " _
                         & "password.", MsgBoxStyle.Exclamation, "Invalid Password")
             Else

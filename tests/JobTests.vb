@@ -85,7 +85,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub AWrongPasswordReportsInvalidPasswordAndLeavesNoOutput()
+    Public Sub AWrongPasswordReportsInvalidPasswordLeavesNoOutputAndARetryRestoresTheFile()
         Dim code As String = EncryptWithScheme(4)
         f.TabControl1.SelectedTab = f.TabPage2
         Click(f.btnBrowseDecrypt, Sub(d) OpenFile(d, Path.Combine(dir, "song.dxs")))
@@ -93,6 +93,10 @@ Public Class JobTests
         Assert.Equal("Invalid Password", title)
         Assert.False(File.Exists(Path.Combine(dir, "song.m4a")))
         Assert.True(File.Exists(Path.Combine(dir, "song.dxs")))
+        Click(f.btnChangeDecrypt, Sub(d) PickFolder(d, dir))
+        Decrypt(code, "secret")
+        Assert.Equal(original, File.ReadAllBytes(Path.Combine(dir, "song.m4a")))
+        Assert.False(File.Exists(Path.Combine(dir, "song.m4a.m4a")))
     End Sub
 
     Private Function EncryptWithScheme(scheme As Integer) As String
