@@ -734,8 +734,8 @@ Partial Public Class frmMain
             Me.strOutputEncrypt = Me.strFileToEncrypt.Substring(varBackslashPos + 1)
             strDirectory = Me.strFileToEncrypt.Substring(0, varBackslashPos + 1)
             Me.strOutputEncrypt = Me.strOutputEncrypt.Replace("."c, "_"c)
-            Me.txtDestinationEncrypt.Text = strDirectory & Me.strOutputEncrypt.Substring(0, Me.strOutputEncrypt.Length - 4) & ".dxs"
-            Me.extension = Me.strOutputEncrypt.Substring(Me.strOutputEncrypt.Length - 3, 3)
+            Me.txtDestinationEncrypt.Text = strDirectory & Me.strOutputEncrypt.Substring(0, Me.strOutputEncrypt.Length - Path.GetExtension(Me.strFileToEncrypt).Length) & ".dxs"
+            Me.extension = Path.GetExtension(Me.strFileToEncrypt).TrimStart("."c)
             Me.btnEncrypt.Enabled = True
             Me.btnChangeEncrypt.Enabled = True
 
@@ -808,7 +808,7 @@ Partial Public Class frmMain
         Me.FolderBrowserDialog.Description = "Select a folder to place the encrypted file in."
 
         If Me.FolderBrowserDialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            Me.txtDestinationEncrypt.Text = Me.FolderBrowserDialog.SelectedPath & "\" & Me.strOutputEncrypt.Substring(0, Me.strOutputEncrypt.Length - 4) & ".dxs"
+            Me.txtDestinationEncrypt.Text = Me.FolderBrowserDialog.SelectedPath & "\" & Me.strOutputEncrypt.Substring(0, Me.strOutputEncrypt.Length - Path.GetExtension(Me.strFileToEncrypt).Length) & ".dxs"
         End If
     End Sub
 
@@ -829,12 +829,12 @@ Partial Public Class frmMain
         Dim keyBytes() As Byte
 
         If Me.txtConPassEncrypt.Text = Me.txtPassEncrypt.Text Then
-            Me.txtPassEncrypt.Text = Me.txtPassEncrypt.Text & Trim(Me.TextBox5.Text)
-            Me.txtConPassEncrypt.Text = Me.txtConPassEncrypt.Text & Trim(Me.TextBox5.Text)
+            'The key comes from the password and the label code; the boxes keep what the user typed.
+            Dim strPassword As String = Me.txtPassEncrypt.Text & Trim(Me.TextBox5.Text)
 
             'Create the keys that will be ued to encrypt the file.
-            keyBytes = CreateKey(Me.txtPassEncrypt.Text)
-            IVByte = CreateIV(Me.txtPassEncrypt.Text)
+            keyBytes = CreateKey(strPassword)
+            IVByte = CreateIV(strPassword)
 
             'Encrypt the file to the selected directory.
             EncryptOrDecryptFile(Me.strFileToEncrypt, Me.txtDestinationEncrypt.Text, keyBytes, IVByte, CryptoAction.ActionEncrypt)
@@ -856,10 +856,13 @@ Partial Public Class frmMain
         Dim keyBytes() As Byte
 
         If Me.txtConPassDecrypt.Text = Me.txtPassDecrypt.Text Then
-            Trim(Me.TextBox6.Text)
-            Me.nn = Mid(Trim(Me.TextBox6.Text), Me.TextBox6.TextLength, 1)
+            Me.TextBox6.Text = Trim(Me.TextBox6.Text)
+            Me.nn = Strings.Right(Trim(Me.TextBox6.Text), 1)
 
             Dim words() As String = Me.TextBox6.Text.Split(CType("-", Char))
+            'The last word is the scheme number; a shorter extension or a code without dashes leaves words empty.
+            words(words.Length - 1) = ""
+            ReDim Preserve words(2)
 
             Me.w = words(0)
             Me.y = words(1)
@@ -882,12 +885,11 @@ Partial Public Class frmMain
                 decoding1()
             End If
 
-            Me.txtPassDecrypt.Text = Me.txtPassDecrypt.Text & Trim(Me.TextBox6.Text)
-            Me.txtConPassDecrypt.Text = Me.txtConPassDecrypt.Text & Trim(Me.TextBox6.Text)
+            Dim strPassword As String = Me.txtPassDecrypt.Text & Trim(Me.TextBox6.Text)
 
             'Generate the keys necessary to decrypt the file.
-            keyBytes = CreateKey(Me.txtPassDecrypt.Text)
-            IVByte = CreateIV(Me.txtPassDecrypt.Text)
+            keyBytes = CreateKey(strPassword)
+            IVByte = CreateIV(strPassword)
 
             'Decrypt the file to the selected destination = Me.txtDestinationDecrypt.Text.
             EncryptOrDecryptFile(Me.strFileToDecrypt, Me.txtDestinationDecrypt.Text, keyBytes, IVByte, CryptoAction.ActionDecrypt)

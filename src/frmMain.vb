@@ -97,6 +97,7 @@ Partial Public Class frmMain
         Dim objRijndaelManaged As RijndaelManaged
         Dim objCryptoStream As CryptoStream
         Try
+            fsOutput = Nothing
             fsInput = New FileStream(strInputFile, FileMode.Open, FileAccess.Read)
             fsOutput = New FileStream(strOutputFile, FileMode.OpenOrCreate, FileAccess.Write)
             fsOutput.SetLength(0)
@@ -168,6 +169,10 @@ Partial Public Class frmMain
             End If
 
         Catch Ex1 As Exception When Err.Number = 53
+            If Direction = CryptoAction.ActionDecrypt Then
+                txtDestinationDecrypt.Text = strDestinationBeforeDecrypt
+                strOutputDecrypt = strOutputBeforeDecrypt
+            End If
             MsgBox("Please check to make sure the path and filename " _
                     & "are correct and if the file exists.", MsgBoxStyle.Exclamation, _
                     "Invalid Path or Filename")
@@ -176,21 +181,25 @@ Partial Public Class frmMain
             If fsInput IsNot Nothing Then fsInput.Close()
             If fsOutput IsNot Nothing Then fsOutput.Close()
             If Direction = CryptoAction.ActionDecrypt Then
-                'Delete the decrypted file
+                'Delete the decrypted file, if this run opened it
                 Dim objFileInfo As New FileInfo(txtDestinationDecrypt.Text)
-                objFileInfo.Delete()
+                If fsOutput IsNot Nothing Then objFileInfo.Delete()
                 'Reset the progress bar
                 pbStatus.Value = 0
                 txtPassDecrypt.Text = ""
                 txtConPassDecrypt.Text = ""
                 txtDestinationDecrypt.Text = strDestinationBeforeDecrypt
                 strOutputDecrypt = strOutputBeforeDecrypt
-                MsgBox("Please check to make sure that you entered the correct " _
-                        & "password.", MsgBoxStyle.Exclamation, "Invalid Password")
+                If TypeOf ex Is CryptographicException Then
+                    MsgBox("Please check to make sure that you entered the correct " _
+                            & "password.", MsgBoxStyle.Exclamation, "Invalid Password")
+                Else
+                    MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Invalid File")
+                End If
             Else
-                'Delete the encrypted file
+                'Delete the encrypted file, if this run opened it
                 Dim objFileInfo As New FileInfo(txtDestinationEncrypt.Text)
-                objFileInfo.Delete()
+                If fsOutput IsNot Nothing Then objFileInfo.Delete()
                 pbStatus.Value = 0
                 txtPassEncrypt.Text = ""
                 txtConPassEncrypt.Text = ""

@@ -36,6 +36,38 @@ Public Class JobTests
         Assert.Equal("Click Browse to load file.", f.txtFileToEncrypt.Text)
         Assert.Equal("", f.TextBox5.Text & f.txtDestinationEncrypt.Text & f.txtPassEncrypt.Text)
         Assert.False(f.btnEncrypt.Enabled)
+        'A .dxs chosen for encryption would be its own destination: it stays as it was.
+        Dim dxs() As Byte = File.ReadAllBytes(Path.Combine(dir, "song.dxs"))
+        Click(f.btnBrowseEncrypt, Sub(d) OpenFile(d, Path.Combine(dir, "song.dxs")))
+        Encrypt("secret")
+        Assert.Equal("Invalid File", title)
+        Assert.Equal(dxs, File.ReadAllBytes(Path.Combine(dir, "song.dxs")))
+    End Sub
+
+    <Fact>
+    Public Sub ARetryAfterTheFileWentMissingUsesThePasswordAsTyped()
+        Dim code As String = EncryptWithScheme(1, Sub() File.Move(Path.Combine(dir, "song.m4a"), Path.Combine(dir, "away")))
+        Assert.Equal("Invalid Path or Filename", title)
+        File.Move(Path.Combine(dir, "away"), Path.Combine(dir, "song.m4a"))
+        Click(f.btnEncrypt, AddressOf ReadMessage)
+        f.TabControl1.SelectedTab = f.TabPage2
+        Click(f.btnBrowseDecrypt, Sub(d) OpenFile(d, Path.Combine(dir, "song.dxs")))
+        File.Move(Path.Combine(dir, "song.dxs"), Path.Combine(dir, "away"))
+        Decrypt(code, "secret")
+        Assert.Equal("Invalid Path or Filename", title)
+        File.Move(Path.Combine(dir, "away"), Path.Combine(dir, "song.dxs"))
+        Click(f.btnDecrypt, AddressOf ReadMessage)
+        Assert.Equal(original, File.ReadAllBytes(Path.Combine(dir, "song.m4a")))
+    End Sub
+
+    <Fact>
+    Public Sub AOneLetterExtensionComesBackUnderItsName()
+        File.Move(Path.Combine(dir, "song.m4a"), Path.Combine(dir, "a.c"))
+        Dim code As String = EncryptWithScheme(3, Nothing, "a.c")
+        f.TabControl1.SelectedTab = f.TabPage2
+        Click(f.btnBrowseDecrypt, Sub(d) OpenFile(d, Path.Combine(dir, "a.dxs")))
+        Decrypt(code, "secret")
+        Assert.Equal(original, File.ReadAllBytes(Path.Combine(dir, "a.c")))
     End Sub
 
     <Fact>
@@ -93,16 +125,22 @@ Public Class JobTests
         Assert.Equal("Invalid Password", title)
         Assert.False(File.Exists(Path.Combine(dir, "song.m4a")))
         Assert.True(File.Exists(Path.Combine(dir, "song.dxs")))
+        Decrypt(code.Replace("-", ""), "secret")
+        Assert.Equal("Invalid Password", title)
+        Decrypt("", "secret")
+        Assert.Equal("Invalid Password", title)
         Click(f.btnChangeDecrypt, Sub(d) PickFolder(d, dir))
         Decrypt(code, "secret")
         Assert.Equal(original, File.ReadAllBytes(Path.Combine(dir, "song.m4a")))
         Assert.False(File.Exists(Path.Combine(dir, "song.m4a.m4a")))
     End Sub
 
-    Private Function EncryptWithScheme(scheme As Integer) As String
+    'Between choosing the file and clicking Encrypt, beforeEncrypt (if any) runs.
+    Private Function EncryptWithScheme(scheme As Integer, Optional beforeEncrypt As Action = Nothing, Optional name As String = "song.m4a") As String
         GetType(frmMain).GetField("objRandom", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, New FixedScheme(scheme))
-        Click(f.btnBrowseEncrypt, Sub(d) OpenFile(d, Path.Combine(dir, "song.m4a")))
+        Click(f.btnBrowseEncrypt, Sub(d) OpenFile(d, Path.Combine(dir, name)))
         Dim code As String = f.TextBox5.Text
+        beforeEncrypt?.Invoke()
         Encrypt("secret")
         Return code
     End Function
