@@ -745,28 +745,28 @@ Partial Public Class frmMain
             Select Case intRand
                 Case Is = 1
                     encoding1()
-                    Me.TextBox5.Text = Me.TextBox5.Text & "-1"
-                    Me.Label15.Text = Me.Label15.Text & "-1"
+                    Me.txtCodeEncrypt.Text = Me.txtCodeEncrypt.Text & "-1"
+                    Me.lblCodeEncrypt.Text = Me.lblCodeEncrypt.Text & "-1"
                 Case Is = 2
                     encoding2()
-                    Me.TextBox5.Text = Me.TextBox5.Text & "-2"
-                    Me.Label15.Text = Me.Label15.Text & "-2"
+                    Me.txtCodeEncrypt.Text = Me.txtCodeEncrypt.Text & "-2"
+                    Me.lblCodeEncrypt.Text = Me.lblCodeEncrypt.Text & "-2"
                 Case Is = 3
                     encoding3()
-                    Me.TextBox5.Text = Me.TextBox5.Text & "-3"
-                    Me.Label15.Text = Me.Label15.Text & "-3"
+                    Me.txtCodeEncrypt.Text = Me.txtCodeEncrypt.Text & "-3"
+                    Me.lblCodeEncrypt.Text = Me.lblCodeEncrypt.Text & "-3"
                 Case Is = 4
                     encoding4()
-                    Me.TextBox5.Text = Me.TextBox5.Text & "-4"
-                    Me.Label15.Text = Me.Label15.Text & "-4"
+                    Me.txtCodeEncrypt.Text = Me.txtCodeEncrypt.Text & "-4"
+                    Me.lblCodeEncrypt.Text = Me.lblCodeEncrypt.Text & "-4"
                 Case Is = 5
                     encoding5()
-                    Me.TextBox5.Text = Me.TextBox5.Text & "-5"
-                    Me.Label15.Text = Me.Label15.Text & "-5"
+                    Me.txtCodeEncrypt.Text = Me.txtCodeEncrypt.Text & "-5"
+                    Me.lblCodeEncrypt.Text = Me.lblCodeEncrypt.Text & "-5"
                 Case Is = 6
                     encoding6()
-                    Me.TextBox5.Text = Me.TextBox5.Text & "-6"
-                    Me.Label15.Text = Me.Label15.Text & "-6"
+                    Me.txtCodeEncrypt.Text = Me.txtCodeEncrypt.Text & "-6"
+                    Me.lblCodeEncrypt.Text = Me.lblCodeEncrypt.Text & "-6"
             End Select
         End If
     End Sub
@@ -830,7 +830,7 @@ Partial Public Class frmMain
 
         If Me.txtConPassEncrypt.Text = Me.txtPassEncrypt.Text Then
             'The key comes from the password and the label code; the boxes keep what the user typed.
-            Dim strPassword As String = Me.txtPassEncrypt.Text & Trim(Me.TextBox5.Text)
+            Dim strPassword As String = Me.txtPassEncrypt.Text & Trim(Me.txtCodeEncrypt.Text)
 
             'Create the keys that will be ued to encrypt the file.
             keyBytes = CreateKey(strPassword)
@@ -856,10 +856,10 @@ Partial Public Class frmMain
         Dim keyBytes() As Byte
 
         If Me.txtConPassDecrypt.Text = Me.txtPassDecrypt.Text Then
-            Me.TextBox6.Text = Trim(Me.TextBox6.Text)
-            Me.nn = Strings.Right(Trim(Me.TextBox6.Text), 1)
+            Me.txtCodeDecrypt.Text = Trim(Me.txtCodeDecrypt.Text)
+            Me.nn = Strings.Right(Trim(Me.txtCodeDecrypt.Text), 1)
 
-            Dim words() As String = Me.TextBox6.Text.Split(CType("-", Char))
+            Dim words() As String = Me.txtCodeDecrypt.Text.Split(CType("-", Char))
             'The last word is the scheme number; a shorter extension or a code without dashes leaves words empty.
             words(words.Length - 1) = ""
             ReDim Preserve words(2)
@@ -885,7 +885,7 @@ Partial Public Class frmMain
                 decoding1()
             End If
 
-            Dim strPassword As String = Me.txtPassDecrypt.Text & Trim(Me.TextBox6.Text)
+            Dim strPassword As String = Me.txtPassDecrypt.Text & Trim(Me.txtCodeDecrypt.Text)
 
             'Generate the keys necessary to decrypt the file.
             keyBytes = CreateKey(strPassword)

@@ -18,8 +18,8 @@ Partial Class frmMain
         Me.txtDestinationEncrypt = New System.Windows.Forms.TextBox()
         Me.btnChangeEncrypt = New System.Windows.Forms.Button()
         Me.Label5 = New System.Windows.Forms.Label()
-        Me.TextBox5 = New System.Windows.Forms.TextBox()
-        Me.Label15 = New System.Windows.Forms.Label()
+        Me.txtCodeEncrypt = New System.Windows.Forms.TextBox()
+        Me.lblCodeEncrypt = New System.Windows.Forms.Label()
         Me.btnEncrypt = New System.Windows.Forms.Button()
         Me.TabPage2 = New System.Windows.Forms.TabPage()
         Me.Label6 = New System.Windows.Forms.Label()
@@ -33,7 +33,7 @@ Partial Class frmMain
         Me.txtDestinationDecrypt = New System.Windows.Forms.TextBox()
         Me.btnChangeDecrypt = New System.Windows.Forms.Button()
         Me.Label10 = New System.Windows.Forms.Label()
-        Me.TextBox6 = New System.Windows.Forms.TextBox()
+        Me.txtCodeDecrypt = New System.Windows.Forms.TextBox()
         Me.btnDecrypt = New System.Windows.Forms.Button()
         Me.pbStatus = New System.Windows.Forms.ProgressBar()
         Me.OpenFileDialog = New System.Windows.Forms.OpenFileDialog()
@@ -66,8 +66,8 @@ Partial Class frmMain
         Me.TabPage1.Controls.Add(Me.txtDestinationEncrypt)
         Me.TabPage1.Controls.Add(Me.btnChangeEncrypt)
         Me.TabPage1.Controls.Add(Me.Label5)
-        Me.TabPage1.Controls.Add(Me.TextBox5)
-        Me.TabPage1.Controls.Add(Me.Label15)
+        Me.TabPage1.Controls.Add(Me.txtCodeEncrypt)
+        Me.TabPage1.Controls.Add(Me.lblCodeEncrypt)
         Me.TabPage1.Controls.Add(Me.btnEncrypt)
         Me.TabPage1.Location = New System.Drawing.Point(4, 22)
         Me.TabPage1.Name = "TabPage1"
@@ -167,19 +167,19 @@ Partial Class frmMain
         Me.Label5.TabIndex = 10
         Me.Label5.Text = "Label code:"
         '
-        'TextBox5
+        'txtCodeEncrypt
         '
-        Me.TextBox5.Location = New System.Drawing.Point(130, 135)
-        Me.TextBox5.Name = "TextBox5"
-        Me.TextBox5.Size = New System.Drawing.Size(150, 20)
-        Me.TextBox5.TabIndex = 11
+        Me.txtCodeEncrypt.Location = New System.Drawing.Point(130, 135)
+        Me.txtCodeEncrypt.Name = "txtCodeEncrypt"
+        Me.txtCodeEncrypt.Size = New System.Drawing.Size(150, 20)
+        Me.txtCodeEncrypt.TabIndex = 11
         '
-        'Label15
+        'lblCodeEncrypt
         '
-        Me.Label15.AutoSize = True
-        Me.Label15.Location = New System.Drawing.Point(290, 138)
-        Me.Label15.Name = "Label15"
-        Me.Label15.TabIndex = 12
+        Me.lblCodeEncrypt.AutoSize = True
+        Me.lblCodeEncrypt.Location = New System.Drawing.Point(290, 138)
+        Me.lblCodeEncrypt.Name = "lblCodeEncrypt"
+        Me.lblCodeEncrypt.TabIndex = 12
         '
         'btnEncrypt
         '
@@ -204,7 +204,7 @@ Partial Class frmMain
         Me.TabPage2.Controls.Add(Me.txtDestinationDecrypt)
         Me.TabPage2.Controls.Add(Me.btnChangeDecrypt)
         Me.TabPage2.Controls.Add(Me.Label10)
-        Me.TabPage2.Controls.Add(Me.TextBox6)
+        Me.TabPage2.Controls.Add(Me.txtCodeDecrypt)
         Me.TabPage2.Controls.Add(Me.btnDecrypt)
         Me.TabPage2.Location = New System.Drawing.Point(4, 22)
         Me.TabPage2.Name = "TabPage2"
@@ -304,12 +304,12 @@ Partial Class frmMain
         Me.Label10.TabIndex = 10
         Me.Label10.Text = "Label code:"
         '
-        'TextBox6
+        'txtCodeDecrypt
         '
-        Me.TextBox6.Location = New System.Drawing.Point(130, 135)
-        Me.TextBox6.Name = "TextBox6"
-        Me.TextBox6.Size = New System.Drawing.Size(150, 20)
-        Me.TextBox6.TabIndex = 11
+        Me.txtCodeDecrypt.Location = New System.Drawing.Point(130, 135)
+        Me.txtCodeDecrypt.Name = "txtCodeDecrypt"
+        Me.txtCodeDecrypt.Size = New System.Drawing.Size(150, 20)
+        Me.txtCodeDecrypt.TabIndex = 11
         '
         'btnDecrypt
         '

@@ -4,7 +4,7 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Builds a dash-joined code from the first three characters of extension and shows it in
-    ''' TextBox5 and Label15. Worked example: "Mp3" gives "109-112-t", and "docx" gives
+    ''' txtCodeEncrypt and lblCodeEncrypt. Worked example: "Mp3" gives "109-112-t", and "docx" gives
     ''' "100-111-99".
     ''' </summary>
     Private Function encoding1()
@@ -247,8 +247,8 @@ Partial Public Class frmMain
         End If
         ' Both controls get the same text. The function sets no return value, so callers read the
         ' result from these controls.
-        TextBox5.Text = first
-        Label15.Text = first
+        txtCodeEncrypt.Text = first
+        lblCodeEncrypt.Text = first
 
     End Function
 End Class

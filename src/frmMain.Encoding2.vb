@@ -248,8 +248,8 @@ Partial Public Class frmMain
                 ret = ret & "-z"
         End Select
         ' The same text goes to both controls, so they always match after a call.
-        TextBox5.Text = ret
-        Label15.Text = ret
+        txtCodeEncrypt.Text = ret
+        lblCodeEncrypt.Text = ret
     End Function
 
 End Class

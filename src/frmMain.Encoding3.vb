@@ -253,8 +253,8 @@ Partial Public Class frmMain
 
         ' The same string goes to both controls and is kept nowhere else, so the next call
         ' replaces it.
-        TextBox5.Text = strSub 'menambahkan teks ke TextBox5.Text
-        Label15.Text = strSub 'output ke label 15
+        txtCodeEncrypt.Text = strSub 'menambahkan teks ke txtCodeEncrypt.Text
+        lblCodeEncrypt.Text = strSub 'output ke lblCodeEncrypt
     End Function
 
 End Class

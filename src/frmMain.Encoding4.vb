@@ -6,7 +6,7 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Builds a dash-separated code from the first three characters of extension and shows it in
-    ''' TextBox5 and Label15. For example, "TXT" or "txt" gives "900-1156-900", and "mp3" gives
+    ''' txtCodeEncrypt and lblCodeEncrypt. For example, "TXT" or "txt" gives "900-1156-900", and "mp3" gives
     ''' "529-676-66".
     ''' </summary>
     Private Function encoding4() As Object
@@ -259,7 +259,7 @@ Partial Public Class frmMain
 
         ' The same string goes to both controls. An extension whose characters all match nothing
         ' leaves both showing empty text.
-        TextBox5.Text = stringTable
-        Label15.Text = stringTable
+        txtCodeEncrypt.Text = stringTable
+        lblCodeEncrypt.Text = stringTable
     End Function
 End Class

@@ -8,7 +8,7 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Builds the label from the first three characters of extension, in the order first, third,
-    ''' second, and writes it to TextBox5 and Label15. For example, "txt" gives 60-60-72.
+    ''' second, and writes it to txtCodeEncrypt and lblCodeEncrypt. For example, "txt" gives 60-60-72.
     ''' </summary>
     Private Function encoding5()
 
@@ -257,8 +257,8 @@ Partial Public Class frmMain
         End If
 
         ' Both controls get the same text.
-        Me.TextBox5.Text = code
-        Me.Label15.Text = code
+        Me.txtCodeEncrypt.Text = code
+        Me.lblCodeEncrypt.Text = code
 
     End Function
 

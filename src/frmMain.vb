@@ -34,9 +34,9 @@ Partial Public Class frmMain
     Friend WithEvents txtFileToDecrypt As System.Windows.Forms.TextBox
     Friend WithEvents btnChangeEncrypt As System.Windows.Forms.Button
     Friend WithEvents btnChangeDecrypt As System.Windows.Forms.Button
-    Friend WithEvents TextBox5 As System.Windows.Forms.TextBox
-    Friend WithEvents TextBox6 As System.Windows.Forms.TextBox
-    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents txtCodeEncrypt As System.Windows.Forms.TextBox
+    Friend WithEvents txtCodeDecrypt As System.Windows.Forms.TextBox
+    Friend WithEvents lblCodeEncrypt As System.Windows.Forms.Label
 
     Private Function CreateKey(ByVal strPassword As String) As Byte()
         'Purpose: Derive a 256-bit key from a string (the password).
@@ -150,8 +150,8 @@ Partial Public Class frmMain
                 txtPassEncrypt.Text = ""
                 txtConPassEncrypt.Text = ""
                 txtDestinationEncrypt.Text = ""
-                TextBox5.Text = ""
-                Label15.Text = ""
+                txtCodeEncrypt.Text = ""
+                lblCodeEncrypt.Text = ""
                 btnChangeEncrypt.Enabled = False
                 btnEncrypt.Enabled = False
 
@@ -163,7 +163,7 @@ Partial Public Class frmMain
                 txtPassDecrypt.Text = ""
                 txtConPassDecrypt.Text = ""
                 txtDestinationDecrypt.Text = ""
-                TextBox6.Text = ""
+                txtCodeDecrypt.Text = ""
                 btnChangeDecrypt.Enabled = False
                 btnDecrypt.Enabled = False
             End If
@@ -443,7 +443,7 @@ Partial Public Class frmMain
             encode += "-" & "j0j"
         End If
 
-        TextBox5.Text = encode
-        Label15.Text = encode
+        txtCodeEncrypt.Text = encode
+        lblCodeEncrypt.Text = encode
     End Function
 End Class

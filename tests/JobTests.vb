@@ -28,13 +28,13 @@ Public Class JobTests
     Public Sub EncryptWritesTheDxsDeletesTheOriginalAndClearsTheForm()
         Click(f.btnBrowseEncrypt, Sub(d) OpenFile(d, Path.Combine(dir, "song.m4a")))
         Assert.Equal(Path.Combine(dir, "song.dxs"), f.txtDestinationEncrypt.Text)
-        Assert.Matches("^[^-]+-[^-]+-[^-]+-[1-6]$", f.TextBox5.Text)
+        Assert.Matches("^[^-]+-[^-]+-[^-]+-[1-6]$", f.txtCodeEncrypt.Text)
         Encrypt("secret")
         Assert.Equal("Encryption Complete" & vbCrLf & vbCrLf & "Total bytes processed = 10000", message)
         Assert.True(File.Exists(Path.Combine(dir, "song.dxs")))
         Assert.False(File.Exists(Path.Combine(dir, "song.m4a")))
         Assert.Equal("Click Browse to load file.", f.txtFileToEncrypt.Text)
-        Assert.Equal("", f.TextBox5.Text & f.txtDestinationEncrypt.Text & f.txtPassEncrypt.Text)
+        Assert.Equal("", f.txtCodeEncrypt.Text & f.txtDestinationEncrypt.Text & f.txtPassEncrypt.Text)
         Assert.False(f.btnEncrypt.Enabled)
         'A .dxs chosen for encryption would be its own destination: it stays as it was.
         Dim dxs() As Byte = File.ReadAllBytes(Path.Combine(dir, "song.dxs"))
@@ -139,7 +139,7 @@ Public Class JobTests
     Private Function EncryptWithScheme(scheme As Integer, Optional beforeEncrypt As Action = Nothing, Optional name As String = "song.m4a") As String
         GetType(frmMain).GetField("objRandom", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, New FixedScheme(scheme))
         Click(f.btnBrowseEncrypt, Sub(d) OpenFile(d, Path.Combine(dir, name)))
-        Dim code As String = f.TextBox5.Text
+        Dim code As String = f.txtCodeEncrypt.Text
         beforeEncrypt?.Invoke()
         Encrypt("secret")
         Return code
@@ -152,7 +152,7 @@ Public Class JobTests
     End Sub
 
     Private Sub Decrypt(code As String, password As String)
-        f.TextBox6.Text = code
+        f.txtCodeDecrypt.Text = code
         f.txtPassDecrypt.Text = password
         f.txtConPassDecrypt.Text = password
         Click(f.btnDecrypt, AddressOf ReadMessage)

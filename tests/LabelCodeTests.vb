@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 Public Class LabelCodeTests
-    'Each scheme's encoder writes the code into TextBox5; the decoder reads its three words as
+    'Each scheme's encoder writes the code into txtCodeEncrypt; the decoder reads its three words as
     'btnDecrypt_Click splits them and appends the extension to the destination.
     <Theory>
     <InlineData(1, "Mp3")>
@@ -21,7 +21,7 @@ Public Class LabelCodeTests
         Using f As New frmMain
             f.extension = ext
             CallPrivate(f, "encoding" & scheme)
-            Dim words() As String = f.TextBox5.Text.Split("-"c)
+            Dim words() As String = f.txtCodeEncrypt.Text.Split("-"c)
             For Each field In {"w", "y", "x"}
                 GetType(frmMain).GetField(field, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, words("wyx".IndexOf(field)))
             Next
