@@ -8,7 +8,7 @@ Partial Public Class frmMain
 #Region "Declarations and Properties"
     Private strOutputEncrypt As String
     Public pd As PersonalData
-    Private nn As String
+    Private strScheme As String
 
     Friend WithEvents OpenFileDialog As System.Windows.Forms.OpenFileDialog
     Friend WithEvents FolderBrowserDialog As System.Windows.Forms.FolderBrowserDialog
@@ -857,7 +857,7 @@ Partial Public Class frmMain
 
         If Me.txtConPassDecrypt.Text = Me.txtPassDecrypt.Text Then
             Me.txtCodeDecrypt.Text = Trim(Me.txtCodeDecrypt.Text)
-            Me.nn = Strings.Right(Trim(Me.txtCodeDecrypt.Text), 1)
+            Me.strScheme = Strings.Right(Trim(Me.txtCodeDecrypt.Text), 1)
 
             Dim words() As String = Me.txtCodeDecrypt.Text.Split(CType("-", Char))
             'The last word is the scheme number; a shorter extension or a code without dashes leaves words empty.
@@ -871,17 +871,17 @@ Partial Public Class frmMain
             'The decoders add the extension; keep the destination as it was, for a retry.
             Me.strDestinationBeforeDecrypt = Me.txtDestinationDecrypt.Text
             Me.strOutputBeforeDecrypt = Me.strOutputDecrypt
-            If nn = "6" Then
+            If strScheme = "6" Then
                 decoding6()
-            ElseIf nn = "5" Then
+            ElseIf strScheme = "5" Then
                 decoding5()
-            ElseIf nn = "4" Then
+            ElseIf strScheme = "4" Then
                 decoding4()
-            ElseIf nn = "3" Then
+            ElseIf strScheme = "3" Then
                 decoding3()
-            ElseIf nn = "2" Then
+            ElseIf strScheme = "2" Then
                 decoding2()
-            ElseIf nn = "1" Then
+            ElseIf strScheme = "1" Then
                 decoding1()
             End If
 
