@@ -859,7 +859,7 @@ Partial Public Class frmMain
             Me.txtCodeDecrypt.Text = Trim(Me.txtCodeDecrypt.Text)
             Me.strScheme = Strings.Right(Trim(Me.txtCodeDecrypt.Text), 1)
 
-            Dim words() As String = Me.txtCodeDecrypt.Text.Split(CType("-", Char))
+            Dim words() As String = Me.txtCodeDecrypt.Text.Split("-"c)
             'The last word is the scheme number; a shorter extension or a code without dashes leaves words empty.
             words(words.Length - 1) = ""
             ReDim Preserve words(2)

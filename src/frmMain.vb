@@ -122,7 +122,7 @@ Partial Public Class frmMain
                 intBytesInCurrentBlock = fsInput.Read(bytBuffer, 0, 4096)
                 objCryptoStream.Write(bytBuffer, 0, intBytesInCurrentBlock)
 
-                lngBytesProcessed = lngBytesProcessed + CLng(intBytesInCurrentBlock)
+                lngBytesProcessed = lngBytesProcessed + intBytesInCurrentBlock
                 pbStatus.Value = CInt(lngBytesProcessed / lngFileLength * 100)
             End While
 
